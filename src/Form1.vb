@@ -77,8 +77,6 @@ Public Class Form1
             GetMaConfig(MAXml, ImportFlows)
             GetImportFlows(MAXml)
 
-            MAXml.Save("c:\temp\1.xml")
-
             GetExportFlows(MAXml)
 
             WebBrowser1.DocumentText = Transform("AttributeFlows.XSLT", MAXml, "")
