@@ -423,7 +423,11 @@ Module Module1
             Dim xslTransform As New System.Xml.Xsl.XslCompiledTransform
             ' The resolver lets xsl:include and xsl:import inside the stylesheet be resolved
             ' relative to its file.
-            Call xslTransform.Load(xslXmlTextReader, mySetting, New XmlUrlResolver)
+            Try
+                Call xslTransform.Load(xslXmlTextReader, mySetting, New XmlUrlResolver)
+            Finally
+                xslXmlTextReader.Close()
+            End Try
 
             ' Transform the source document into the results stream
             Call xslTransform.Transform(xmlDoc.CreateNavigator, argList, xsrTransformResults)
@@ -508,8 +512,8 @@ Module Module1
             oProcess.StartInfo.CreateNoWindow = True
             oProcess.Start()
 
-            ' Read StandardError
-            Dim errors As String = oProcess.StandardError.ReadToEnd()
+            ' Read StandardError in the background, so that a full output pipe cannot block the export program
+            Dim errors As Task(Of String) = oProcess.StandardError.ReadToEndAsync()
 
             ' Read StandardOutput to verify the result
             Dim result As String = oProcess.StandardOutput.ReadToEnd()

@@ -19,6 +19,7 @@ Module Program
 
         For Each Item As String In Directory.GetFiles(Source, "MA-*.xml").Concat({Path.Combine(Source, "MV.XML")})
             File.Copy(Item, Path.Combine(args(0), Path.GetFileName(Item)), True)
+            Console.WriteLine("Exported " & Item)
         Next
         Console.WriteLine("Successfully exported the configuration to " & args(0))
         Return 0

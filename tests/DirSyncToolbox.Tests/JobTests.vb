@@ -10,15 +10,17 @@ Public Class JobTests
     Private Const REGKEY As String = "SYSTEM\CurrentControlSet\Services\FIMSynchronizationService\Parameters"
 
     ' Runs the action with the service's registry value Path set to the given folder (Nothing: no
-    ' value), then puts the value back.
+    ' value), then puts the value back. Flush writes the value where the export tool's process reads it.
     Private Shared Sub WithServicePath(folder As String, action As Action)
         Dim Key As RegistryKey = Registry.LocalMachine.OpenSubKey(REGKEY, True)
         Dim Saved As Object = Key.GetValue("Path")
         Try
             If folder Is Nothing Then Key.DeleteValue("Path") Else Key.SetValue("Path", folder)
+            Key.Flush()
             action()
         Finally
             Key.SetValue("Path", Saved)
+            Key.Flush()
         End Try
     End Sub
 
@@ -66,6 +68,19 @@ Public Class JobTests
         Assert.Matches("person</td>(\s*<[^>]+>)*Attribute<", Page)
         Assert.Matches("<td>member</td>\s*<td>Reference</td>\s*<td>Multi-valued</td>\s*<td>No</td>", Page)
         Assert.Matches("<td>accountName</td>\s*<td>String</td>\s*<td>Single-valued</td>\s*<td>Yes</td>", Page)
+
+        ' A service with many agents, whose export lists more than the output pipe holds.
+        Dim Service As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & "/"
+        Directory.CreateDirectory(Service & "Bin")
+        Directory.CreateDirectory(Service & "Data")
+        Dim Installed As String = CStr(Registry.LocalMachine.OpenSubKey(REGKEY).GetValue("Path"))
+        File.Copy(Installed & "Bin/svrexport.exe", Service & "Bin/svrexport.exe")
+        File.Copy(Installed & "Data/MV.XML", Service & "Data/MV.XML")
+        For Agent As Integer = 1 To 1000
+            File.WriteAllText(Service & "Data/MA-{" & Guid.NewGuid().ToString() & "}.xml", "<ma-data/>")
+        Next
+        WithServicePath(Service, Sub() Assert.True(Task.Run(AddressOf ExportData).Wait(60000), "The export did not finish"))
+        Directory.Delete(Service, True)
     End Sub
 
     <Fact>
