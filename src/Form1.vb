@@ -64,17 +64,17 @@ Public Class Form1
         Try
             Me.Cursor = Cursors.WaitCursor
             ExportData()
-            Dim ImportFlows As XmlElement
+            Dim MaData As XmlElement
             Dim MAXml As New XmlDocument
 
             ' The root holds an empty mv-object-types element, and ma-data is appended after it as
             ' a sibling. GetMaConfig is handed that ma-data element, so it must already be in the
             ' document before the call.
             MAXml.LoadXml("<mv-population><mv-object-types/></mv-population>")
-            ImportFlows = MAXml.CreateElement("ma-data")
-            MAXml.DocumentElement.AppendChild(ImportFlows)
+            MaData = MAXml.CreateElement("ma-data")
+            MAXml.DocumentElement.AppendChild(MaData)
 
-            GetMaConfig(MAXml, ImportFlows)
+            GetMaConfig(MAXml, MaData)
             GetImportFlows(MAXml)
 
             GetExportFlows(MAXml)

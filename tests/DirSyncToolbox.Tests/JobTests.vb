@@ -88,9 +88,9 @@ Public Class JobTests
         ExportData()
         Dim MAXml As New XmlDocument
         MAXml.LoadXml("<mv-population><mv-object-types/></mv-population>")
-        Dim ImportFlows As XmlElement = MAXml.CreateElement("ma-data")
-        MAXml.DocumentElement.AppendChild(ImportFlows)
-        GetMaConfig(MAXml, ImportFlows)
+        Dim MaData As XmlElement = MAXml.CreateElement("ma-data")
+        MAXml.DocumentElement.AppendChild(MaData)
+        GetMaConfig(MAXml, MaData)
         GetImportFlows(MAXml)
         GetExportFlows(MAXml)
         Dim Page As String = Transform("AttributeFlows.XSLT", MAXml, "")
