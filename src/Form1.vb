@@ -10,10 +10,6 @@ Public Class Form1
     End Sub
 
     Private Sub MetaverseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MetaverseToolStripMenuItem.Click
-        ' Catch Exception below gives no type, so it stores the caught exception in this local
-        ' rather than declaring a new one.
-        Dim Exception As Exception
-
         ' Any failure in these steps ends in one message box, and the browser keeps its previous
         ' page because DocumentText is only set last.
         Try
@@ -24,8 +20,8 @@ Public Class Form1
             MVXML.Load(FilePath)
 
             WebBrowser1.DocumentText = Transform("ActiveMetaverseDesign.XSLT", MVXML, "")
-        Catch Exception
-            MsgBox(Exception.Message, MsgBoxStyle.Exclamation, "Get Metaverse Configuration")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Get Metaverse Configuration")
         Finally
             ' Runs on success and on failure, so the wait cursor never stays.
             Me.Cursor = Cursors.Default
@@ -33,34 +29,28 @@ Public Class Form1
     End Sub
 
     Private Sub WindowsAzureActiveDirectoryConnectorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WindowsAzureActiveDirectoryConnectorToolStripMenuItem.Click
-        Dim Exception As Exception
-
         Try
             Me.Cursor = Cursors.WaitCursor
             WebBrowser1.DocumentText = GetMaStats("Windows Azure Active Directory Connector")
-        Catch Exception
-            MsgBox(Exception.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
     End Sub
 
     Private Sub ActiveDirectoryConnectorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActiveDirectoryConnectorToolStripMenuItem.Click
-        Dim Exception As Exception
-
         Try
             Me.Cursor = Cursors.WaitCursor
             WebBrowser1.DocumentText = GetMaStats("Active Directory Connector")
-        Catch Exception
-            MsgBox(Exception.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
     End Sub
 
     Private Sub AttributeFlowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AttributeFlowToolStripMenuItem.Click
-        Dim Exception As Exception
-
         Try
             Me.Cursor = Cursors.WaitCursor
             ExportData()
@@ -80,8 +70,8 @@ Public Class Form1
             GetExportFlows(MAXml)
 
             WebBrowser1.DocumentText = Transform("AttributeFlows.XSLT", MAXml, "")
-        Catch Exception
-            MsgBox(Exception.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Get Management Agent Info Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
