@@ -48,11 +48,11 @@ Module Module1
                     ' and always adds a new one, so running it first keeps one flow-set per object
                     ' type.
                     If xmlDoc.SelectNodes("//flow-set[@mv-object-type='" & _
-                                          xmlFlow.GetAttribute("mv-object-type").ToString & "']").Count = 0 Then
+                                          xmlFlow.GetAttribute("mv-object-type") & "']").Count = 0 Then
 
                         ' First time, let's create flow-set
                         xmlMvObject = xmlDoc.CreateElement("flow-set")
-                        xmlMvObject.SetAttribute("mv-object-type", xmlFlow.GetAttribute("mv-object-type").ToString)
+                        xmlMvObject.SetAttribute("mv-object-type", xmlFlow.GetAttribute("mv-object-type"))
                         ' The target document must already contain an mv-object-types element, or
                         ' SelectSingleNode returns Nothing and this throws NullReferenceException.
                         ' New sets go under the first such element.
@@ -62,7 +62,7 @@ Module Module1
 
                         ' Flow-set has already been created. Get one
                         xmlMvObject = xmlDoc.SelectSingleNode("//flow-set[@mv-object-type='" & _
-                                                        xmlFlow.GetAttribute("mv-object-type").ToString & "']")
+                                                        xmlFlow.GetAttribute("mv-object-type") & "']")
 
                     End If
 
